@@ -293,8 +293,9 @@ Public Class ExtractZipFile
                     dd.CRC32 = BitConverter.ToUInt32(ByteArray, 4)
                     dd.CompressedSize = BitConverter.ToUInt32(ByteArray, 8)
                     dd.UncompressedSize = BitConverter.ToUInt32(ByteArray, 12)
-                    ' The entry is built from the local header read just before. dd's CRC and
-                    ' sizes are not copied into it.
+                    ' The entry is built from the local header read just before, with dd's sizes.
+                    lfh.TrueCompressedSize = dd.CompressedSize
+                    lfh.TrueUnCompressedSize = dd.UncompressedSize
                     CreateZipped(lfh)
                     ' Signature, CRC and two 32-bit sizes: 4 + 4 + 4 + 4 = 16 bytes.
                     m_nFilePosition = m_nFilePosition + 16
@@ -318,7 +319,7 @@ Public Class ExtractZipFile
                     cds.InternalFileAttributes = BitConverter.ToUInt16(ByteArray, 36)
                     cds.ExternalFileAttributes = BitConverter.ToUInt32(ByteArray, 38)
                     cds.RelativeOffset = BitConverter.ToUInt32(ByteArray, 42)
-                    If cds.CompressedSize > 0 Then
+                    If cds.FileNameLength > 0 Then
                         ByteArray = ReadBytes(fs, cds.FileNameLength, c_BIGNEGATIVENUMBER)
                         cds.FileName = FindZeroTerminatedString(ByteArray)
                         cds.Path = String.Empty
@@ -375,6 +376,7 @@ Public Class ExtractZipFile
                         cds.TrueUnCompressedSize = cds.UncompressedSize
                     End If
 
+                    cds.FileComment = String.Empty
                     If cds.FileCommentLength > 0 Then
                         ByteArray = ReadBytes(fs, cds.FileCommentLength, c_BIGNEGATIVENUMBER)
                         cds.FileComment = FindZeroTerminatedString(ByteArray)
@@ -415,11 +417,13 @@ Public Class ExtractZipFile
                 Else
                     ' An unrecognised signature stops parsing. Entries found so far remain in the
                     ' list.
-                    Dim sw As StreamWriter = File.AppendText(MainForm.UserDirectory & "Exceptions.log")
-                    ' Write to the file:
-                    sw.WriteLine(String.Format(My.Resources.UnknownSignature, Now, m_nSignature, m_nFilePosition, m_sZipFileName))
-                    ' Close the stream:
-                    sw.Close()
+                    If MainForm.LogExceptions Then
+                        Dim sw As StreamWriter = File.AppendText(MainForm.UserDirectory & "Exceptions.log")
+                        ' Write to the file:
+                        sw.WriteLine(String.Format(My.Resources.UnknownSignature, Now, m_nSignature, m_nFilePosition, m_sZipFileName))
+                        ' Close the stream:
+                        sw.Close()
+                    End If
                     Exit Sub
                 End If
             Loop
@@ -507,7 +511,7 @@ Public Class ExtractZipFile
         day = dosDate And &H1F   ' 0000 0000 0001 1111
         month = (dosDate And &H1E0) \ &H20 ' 0000 0001 1110 0000
         year = (dosDate And &H7E00) \ &H200 + 1980 ' 0111 1110 0000 0000
-        If dosDate < 0 Then year += 64 ' last bit set
+        If (dosDate And &H8000) <> 0 Then year += 64 ' last bit set
         Dim sFmtDOSDate As String = String.Format(My.Resources.FmtDOSDate, month, day, year)
         Return sFmtDOSDate
     End Function

@@ -93,6 +93,7 @@ Partial Class MainForm
         Me.cmsZippedFiles = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.tsmiZippedFolder = New System.Windows.Forms.ToolStripMenuItem
         Me.tsmiZippedOpen = New System.Windows.Forms.ToolStripMenuItem
+        Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
         Me.MenuStrip1.SuspendLayout()
         Me.ssStatus.SuspendLayout()
         Me.splitMaster.Panel1.SuspendLayout()
@@ -766,6 +767,11 @@ Partial Class MainForm
         Me.tsmiZippedOpen.Size = New System.Drawing.Size(181, 22)
         Me.tsmiZippedOpen.Text = "ToolStripMenuItem2"
         '
+        'Timer1
+        '
+        Me.Timer1.Enabled = True
+        Me.Timer1.Interval = 1000
+        '
         'MainForm
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
@@ -872,5 +878,6 @@ Partial Class MainForm
     Friend WithEvents cmsZippedFiles As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents tsmiZippedFolder As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmiZippedOpen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
 
 End Class

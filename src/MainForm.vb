@@ -21,9 +21,15 @@ Public Class MainForm
 
 #Region " Class Variables "
 
-    Private m_sRegistryKey As String
-    Private m_sExplorerExe As String
-    Private m_sWinZipExe As String
+    Private Shared m_sRegistryKey As String
+    Private Shared m_sExplorerExe As String
+    Private Shared m_sWinZipExe As String
+    Private Shared m_sFileExtensions As String
+    Private Shared m_DuplicateColor As Color
+    Private Shared m_CancelButtonColor As Color
+    Private Shared m_bLogExceptions As Boolean
+    Private Shared m_MruFiles As MruList
+    Private Shared m_MruSearches As MruList
     Private m_bTabsStarted As Boolean = False
     Private m_dblVersion As Double
     Private m_sVersion As String
@@ -79,6 +85,93 @@ Public Class MainForm
             Return m_bLogSignatures
         End Get
     End Property
+
+    Public Shared ReadOnly Property MruFiles() As MruList
+        Get
+            Return m_MruFiles
+        End Get
+    End Property
+
+    Public Shared ReadOnly Property MruSearches() As MruList
+        Get
+            Return m_MruSearches
+        End Get
+    End Property
+
+    Public Shared Property ExplorerExecutable() As String
+        Get
+            Return m_sExplorerExe
+        End Get
+        Set(ByVal value As String)
+            m_sExplorerExe = value
+            SaveRegistryValue(My.Resources.RegExplorer, value)
+        End Set
+    End Property
+
+    Public Shared Property WinZipExecutable() As String
+        Get
+            Return m_sWinZipExe
+        End Get
+        Set(ByVal value As String)
+            m_sWinZipExe = value
+            SaveRegistryValue(My.Resources.RegWinZip, value)
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' The patterns that a search looks for, separated by ";".
+    ''' </summary>
+    Public Shared Property FileExtensions() As String
+        Get
+            Return m_sFileExtensions
+        End Get
+        Set(ByVal value As String)
+            m_sFileExtensions = value
+            SaveRegistryValue("FileExtensions", value)
+        End Set
+    End Property
+
+    Public Shared Property DuplicateColor() As Color
+        Get
+            Return m_DuplicateColor
+        End Get
+        Set(ByVal value As Color)
+            m_DuplicateColor = value
+            SaveRegistryValue("DuplicateColor", value.ToArgb)
+        End Set
+    End Property
+
+    Public Shared Property CancelButtonColor() As Color
+        Get
+            Return m_CancelButtonColor
+        End Get
+        Set(ByVal value As Color)
+            m_CancelButtonColor = value
+            SaveRegistryValue("CancelButtonColor", value.ToArgb)
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Whether an unknown signature is appended to Exceptions.log.
+    ''' </summary>
+    Public Shared Property LogExceptions() As Boolean
+        Get
+            Return m_bLogExceptions
+        End Get
+        Set(ByVal value As Boolean)
+            m_bLogExceptions = value
+            SaveRegistryValue("LogExceptions", value)
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Writes one setting under the program's key, which MainForm_Load opens and reads back.
+    ''' </summary>
+    Friend Shared Sub SaveRegistryValue(ByVal sName As String, ByVal oValue As Object)
+        Dim keyApplication As RegistryKey = Registry.CurrentUser.CreateSubKey(m_sRegistryKey)
+        keyApplication.SetValue(sName, oValue)
+        keyApplication.Close()
+    End Sub
 
 #End Region
 
@@ -397,7 +490,7 @@ Public Class MainForm
         Panel.Text = Today.ToShortDateString() & "  " & TimeOfDay.ToLongTimeString
     End Sub
 
-    Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         GetPanelTime()
     End Sub
 
@@ -408,6 +501,14 @@ Public Class MainForm
 
     Private Sub AboutToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AboutToolStripMenuItem.Click
         Dim dlg As New About
+        dlg.ShowDialog(Me)
+        dlg.Dispose()
+        dlg = Nothing
+
+    End Sub
+
+    Private Sub OptionsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles OptionsToolStripMenuItem.Click
+        Dim dlg As New Options
         dlg.ShowDialog(Me)
         dlg.Dispose()
         dlg = Nothing
@@ -436,7 +537,7 @@ Public Class MainForm
         End If
 
         Me.m_ZipData = New ZipData
-        Me.m_ZipData.Item("SearchPath") = dir
+        Me.m_ZipData.ZipInfo_Item("SearchPath") = dir
 
         ZipFile.ResetSequence()
         ZippedFile.ResetSequence()
@@ -458,7 +559,7 @@ Public Class MainForm
 
             FS = My.Computer.FileSystem
 
-            For Each filepath As String In FS.GetFiles(dir, FileIO.SearchOption.SearchTopLevelOnly, "*.zip")
+            For Each filepath As String In FS.GetFiles(dir, FileIO.SearchOption.SearchTopLevelOnly, m_sFileExtensions.Split(";"c))
                 If Me.m_bCancel Then
                     Exit For
                 End If
@@ -578,6 +679,12 @@ Public Class MainForm
 
         m_sExplorerExe = keyApplication.GetValue(My.Resources.RegExplorer, My.Resources.RegExplorerDefault).ToString
         m_sWinZipExe = keyApplication.GetValue(My.Resources.RegWinZip, My.Resources.RegWinZipDefault).ToString
+        m_sFileExtensions = keyApplication.GetValue("FileExtensions", "*.zip").ToString
+        m_DuplicateColor = Color.FromArgb(CInt(keyApplication.GetValue("DuplicateColor", Color.Cyan.ToArgb)))
+        m_CancelButtonColor = Color.FromArgb(CInt(keyApplication.GetValue("CancelButtonColor", Color.Plum.ToArgb)))
+        m_bLogExceptions = CBool(keyApplication.GetValue("LogExceptions", True))
+        m_MruFiles = New MruList("MruFiles", CInt(keyApplication.GetValue("MruFiles", 10)))
+        m_MruSearches = New MruList("MruSearches", CInt(keyApplication.GetValue("MruSearches", 10)))
         keyApplication.Close()
         keySoftware.Close()
 
@@ -687,7 +794,7 @@ Public Class MainForm
                 Exit Sub
             End If
 
-            Dim rootNode As TreeNode = Me.tvZipFiles.Nodes.Add(Me.m_ZipData.Item("SearchPath").ToString())
+            Dim rootNode As TreeNode = Me.tvZipFiles.Nodes.Add(Me.m_ZipData.ZipInfo_Item("SearchPath").ToString())
 
             For Each ppDR As DataRow In Me.m_ZipData.ZipFiles.Rows
                 Application.DoEvents()
@@ -760,7 +867,7 @@ Public Class MainForm
         Me.m_btnCancel.Text = "&Cancel Current Process"
         Me.m_btnCancel.AutoSize = True
         Me.m_btnCancel.Location = New System.Drawing.Point(0, 0)
-        Me.m_btnCancel.BackColor = Color.Plum
+        Me.m_btnCancel.BackColor = m_CancelButtonColor
         AddHandler Me.m_btnCancel.Click, AddressOf btnCancel_Click
 
         Me.m_Cntrl = TabControl1.SelectedTab
@@ -832,7 +939,7 @@ Public Class MainForm
                 sCurLvl1 = ppDRV.Item("FileName").ToString
                 ndCurLvl1 = rootNode.Nodes.Add(sCurLvl1)
             Else
-                ndCurLvl1.BackColor = Color.Cyan
+                ndCurLvl1.BackColor = m_DuplicateColor
             End If
         Next
         dvZippedFile.Dispose()

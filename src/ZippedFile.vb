@@ -279,8 +279,8 @@ Public Class ZippedFile
   Public ReadOnly Property CompressionMethodFmt() As String
     Get
       ' Any code without a branch, including Reserved13, 15 to 17 and values above 98, returns
-      ' this exact text, so callers matching the result must use it as spelled.
-      Dim csFmt As String = "Unknow"
+      ' this text.
+      Dim csFmt As String = "Unknown"
       If m_nCompressionMethod = ZippedFile.eCompMethod.Stored Then
         csFmt = "Stored"
       ElseIf m_nCompressionMethod = ZippedFile.eCompMethod.Shrunk Then
