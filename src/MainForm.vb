@@ -408,12 +408,15 @@ Public Class MainForm
         If tabControl.SelectedTab.Equals(tpZipFiles) Then
             gbMasterZipped.Visible = False
             gbIntro.Visible = True
+            ' Mono leaves a list's column header under its items when they changed while it was hidden; a relayout lifts it
+            lvZipFiles.AutoResizeColumns(ColumnHeaderAutoResizeStyle.None)
         ElseIf tabControl.SelectedTab.Equals(tpZipFileTree) Then
             gbMasterZipped.Visible = False
             gbIntro.Visible = True
         ElseIf tabControl.SelectedTab.Equals(tpZippedFiles) Then
             gbIntro.Visible = False
             gbMasterZipped.Visible = True
+            lvZippedFiles.AutoResizeColumns(ColumnHeaderAutoResizeStyle.None)
         ElseIf tabControl.SelectedTab.Equals(tpZippedFileTree) Then
             gbIntro.Visible = False
             gbMasterZipped.Visible = True
@@ -699,12 +702,12 @@ Public Class MainForm
 
         Me.gbMasterZipped.Location = New Point(4, 0)
         Me.gbMasterZipped.Width = Me.splitMaster.Size.Width - (Me.gbMasterZipped.Location.X * 2)
-        Me.gbMasterZipped.Height = (Me.splitMaster.Size.Height - Me.splitMaster.SplitterDistance) - (Me.gbMasterZipped.Location.X)
+        Me.gbMasterZipped.Height = Me.splitMaster.Panel2.Height - Me.gbMasterZipped.Location.X
         Me.gbMasterZipped.Visible = False
 
         Me.gbIntro.Location = New Point(4, 0)
         Me.gbIntro.Width = Me.splitMaster.Size.Width - (Me.gbIntro.Location.X * 2)
-        Me.gbIntro.Height = (Me.splitMaster.Size.Height - Me.splitMaster.SplitterDistance) - (Me.gbIntro.Location.X)
+        Me.gbIntro.Height = Me.splitMaster.Panel2.Height - Me.gbIntro.Location.X
         Me.gbIntro.Text = m_sProgramName
         Me.lblIntroMsg.Text = "Welcome to " & m_sProgramName & " Version " & m_sVersion & Chr(13) & Chr(10) & "This program is still in ALPHA development and testing." & Chr(13) & Chr(10) & "Use of this program is at your own risk. Future ALPHA/BETA releases may function differently."
         Me.gbIntro.Visible = True
@@ -878,7 +881,13 @@ Public Class MainForm
                 Me.m_Cntrl = Me.m_Cntrl.Controls(0)
             End If
         End If
+        ' Mono paints and hit-tests a list held by BeginUpdate from its old layout and throws: the lists are hidden
+        ' until ShowAllUnlock, so the cancel button goes in front on the tab page of a list
+        If TypeOf Me.m_Cntrl Is ListView Then Me.m_Cntrl = Me.m_Cntrl.Parent
         Me.m_Cntrl.Controls.Add(Me.m_btnCancel)
+        Me.m_btnCancel.BringToFront()
+        Me.lvZipFiles.Hide()
+        Me.lvZippedFiles.Hide()
 
         Me.lvZipFiles.BeginUpdate()
         Me.lvZippedFiles.BeginUpdate()
@@ -919,6 +928,11 @@ Public Class MainForm
         Me.lvZipFiles.EndUpdate()
         Me.lvZippedFiles.EndUpdate()
         Me.tvZipFiles.EndUpdate()
+        ' Shown again, with their column headers lifted as on a tab change
+        Me.lvZipFiles.Show()
+        Me.lvZippedFiles.Show()
+        Me.lvZipFiles.AutoResizeColumns(ColumnHeaderAutoResizeStyle.None)
+        Me.lvZippedFiles.AutoResizeColumns(ColumnHeaderAutoResizeStyle.None)
     End Sub
 
     Private Sub ShowZippedFilesTree()

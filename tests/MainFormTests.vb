@@ -89,6 +89,57 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
+    Public Sub DetailsAndWelcomeFillThePanelBelowTheLists()
+        Using form As MainForm = LoadedForm()
+            For Each box As GroupBox In {form.gbMasterZipped, form.gbIntro}
+                Assert.InRange(box.Bottom, form.splitMaster.Panel2.Height - 8, form.splitMaster.Panel2.Height)
+            Next
+            Assert.InRange(form.lblMZComment.Bottom, 0, form.gbMasterZipped.Height)
+            Assert.InRange(form.lblIntroMsg.Bottom, 0, form.gbIntro.Height)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SearchHidesTheListsBehindTheCancelButtonAndShowsThemWithTheirHeaders()
+        Using form As MainForm = LoadedForm()
+            Dim during As New List(Of Boolean)
+            AddHandler form.ssStatus.Items(0).TextChanged,
+                Sub()
+                    If form.ssStatus.Items(0).Text.StartsWith("Processing") Then
+                        during.Add(form.Controls.Find("btnCancel", True)(0).Visible)
+                        ' Each list with its tab shown, as when the tabs are clicked during the search.
+                        For Each list As ListView In {form.lvZippedFiles, form.lvZipFiles}
+                            form.TabControl1.SelectedTab = CType(list.Parent, TabPage)
+                            during.Add(list.Visible)
+                        Next
+                    End If
+                End Sub
+            Search(form, ArchiveTree("comments.zip"))
+
+            Assert.Equal({True, False, False}, during)
+            Assert.Empty(form.Controls.Find("btnCancel", True))
+            Assert.True(form.lvZipFiles.Visible)
+            Assert.Equal("HeaderControl", ControlAt(form.lvZipFiles, New Point(5, 5)).GetType().Name)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ColumnHeadersStayOnTopOfListsFilledOnAnotherTab()
+        Using form As MainForm = LoadedForm()
+            Dim dir As String = ArchiveTree("comments.zip")
+            Search(form, dir)
+            form.TabControl1.SelectedTab = form.tpZippedFiles
+            Search(form, dir)
+            form.TabControl1.SelectedTab = form.tpZipFiles
+            Assert.Equal("HeaderControl", ControlAt(form.lvZipFiles, New Point(5, 5)).GetType().Name)
+
+            Search(form, dir)
+            form.TabControl1.SelectedTab = form.tpZippedFiles
+            Assert.Equal("HeaderControl", ControlAt(form.lvZippedFiles, New Point(5, 5)).GetType().Name)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SelectingAnEntryShowsItsDetails()
         Using form As MainForm = LoadedForm()
             Dim dir As String = ArchiveTree("comments.zip")

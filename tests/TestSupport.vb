@@ -65,6 +65,25 @@ Friend Module TestSupport
         Return dialog
     End Function
 
+    ''' <summary>
+    ''' The control that a click at the point of the control reaches: the deepest window that the X
+    ''' server shows there, found through Mono's X11 driver.
+    ''' </summary>
+    Public Function ControlAt(ByVal target As Control, ByVal point As Point) As Control
+        Dim x11 As Type = GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUIX11")
+        Dim translate As MethodInfo = x11.GetMethod("XTranslateCoordinates", BindingFlags.NonPublic Or BindingFlags.Static)
+        Dim display As Object = x11.GetField("DisplayHandle", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
+        ' Display, from, to, x, y, x and y in "to", the child of "to" at the point.
+        Dim args() As Object = {display, target.Handle, target.Handle, point.X, point.Y, 0, 0, IntPtr.Zero}
+        Do
+            translate.Invoke(Nothing, args)
+            If IntPtr.Zero.Equals(args(7)) Then
+                Return Control.FromHandle(CType(args(2), IntPtr))
+            End If
+            args(2) = args(7)
+        Loop
+    End Function
+
     Public Function Texts(ByVal list As ListView) As List(Of String)
         Dim result As New List(Of String)
         For Each item As ListViewItem In list.Items
