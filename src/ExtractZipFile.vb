@@ -32,8 +32,8 @@ Public Class ExtractZipFile
 
 
     ''' <summary>
-    ''' Header IDs that can open an extra-field block. The parser tests the first block's ID against
-    ''' 1, the Zip64 value.
+    ''' Header IDs that can open an extra-field block. The parser looks for the block whose ID is 1,
+    ''' the Zip64 value.
     ''' </summary>
     Public Enum ExtraField As UInt16
         Zip64 = &H1
@@ -156,6 +156,7 @@ Public Class ExtractZipFile
             Dim ByteArray() As Byte
             Dim n As Integer = 0
             Dim nPosn As Integer
+            Dim nZip64 As Integer
             m_nFilePosition = 0
             ' Every branch below must either advance m_nFilePosition or exit, or this loop never
             ' ends.
@@ -195,7 +196,7 @@ Public Class ExtractZipFile
                     ' The file name follows the fixed header directly, so it is read from the
                     ' current position.
                     ByteArray = ReadBytes(fs, lfh.FileNameLength, c_BIGNEGATIVENUMBER)
-                    lfh.FileName = FindZeroTerminatedString(ByteArray)
+                    lfh.FileName = FindZeroTerminatedString(ByteArray, lfh.GeneralPurposeFlag)
                     lfh.Path = String.Empty
                     ' "docs/a.txt" becomes Path "docs\" and FileName "a.txt". Names ending in "/"
                     ' are directories and are left whole.
@@ -205,41 +206,36 @@ Public Class ExtractZipFile
                         lfh.Path = lfh.Path.Replace("/", Path.DirectorySeparatorChar)
                         lfh.FileName = lfh.FileName.Substring(nPosn + 1, lfh.FileName.Length - nPosn - 1)
                     End If
+                    nZip64 = -1
                     If lfh.ExtraFieldLength > 0 Then
                         lfh.ExtraField = ReadBytes(fs, lfh.ExtraFieldLength, c_BIGNEGATIVENUMBER)
-                        ' Only the first extra-field block is examined, so a Zip64 block must come
-                        ' first to be recognised.
-                        m_nExtraFieldSignature = BitConverter.ToUInt16(lfh.ExtraField, 0)
-                        If m_nExtraFieldSignature = &H1 Then
+                        ' The Zip64 block may stand after other extra-field blocks.
+                        nZip64 = FindExtraField(lfh.ExtraField, ExtraField.Zip64)
+                        If nZip64 >= 0 Then
                             ' this is a ZIP64 Local File extra field structure
-                            z64.Tag = BitConverter.ToUInt16(lfh.ExtraField, 0)
-                            z64.Size = BitConverter.ToUInt16(lfh.ExtraField, 2)
+                            z64.Tag = BitConverter.ToUInt16(lfh.ExtraField, nZip64)
+                            z64.Size = BitConverter.ToUInt16(lfh.ExtraField, nZip64 + 2)
                             ' Zip64 layout: tag (2), size (2), uncompressed (8), compressed (8),
                             ' then offset (8) and disk (4) only when size exceeds 16.
-                            z64.UncompressedSize = BitConverter.ToInt64(lfh.ExtraField, 4)
-                            z64.CompressedSize = BitConverter.ToInt64(lfh.ExtraField, 12)
+                            z64.UncompressedSize = BitConverter.ToInt64(lfh.ExtraField, nZip64 + 4)
+                            z64.CompressedSize = BitConverter.ToInt64(lfh.ExtraField, nZip64 + 12)
                             If z64.Size > 16 Then
-                                z64.RelativeHeaderOffset = BitConverter.ToUInt64(lfh.ExtraField, 20)
-                                z64.DiskStartNumber = BitConverter.ToUInt32(lfh.ExtraField, 28)
+                                z64.RelativeHeaderOffset = BitConverter.ToUInt64(lfh.ExtraField, nZip64 + 20)
+                                z64.DiskStartNumber = BitConverter.ToUInt32(lfh.ExtraField, nZip64 + 28)
                             End If
                         End If
                     End If
-                    If lfh.CompressedSize = c_ALLONES Then
-                        ' see if this is a zip64 File.
-                        If BitConverter.ToUInt16(lfh.ExtraField, 0) = 1 Then
-                            ' this is a ZIP64 Local File extra field structure
-                            lfh.TrueCompressedSize = z64.CompressedSize
-                        End If
+                    ' An all-ones size with no Zip64 block is taken as it stands.
+                    If lfh.CompressedSize = c_ALLONES And nZip64 >= 0 Then
+                        ' this is a ZIP64 Local File extra field structure
+                        lfh.TrueCompressedSize = z64.CompressedSize
                     Else
                         lfh.TrueCompressedSize = lfh.CompressedSize
                     End If
 
-                    If lfh.UncompressedSize = c_ALLONES Then
-                        ' see if this is a zip64 File.
-                        If BitConverter.ToUInt16(lfh.ExtraField, 0) = 1 Then
-                            ' this is a ZIP64 Local File extra field structure
-                            lfh.TrueUnCompressedSize = z64.UncompressedSize
-                        End If
+                    If lfh.UncompressedSize = c_ALLONES And nZip64 >= 0 Then
+                        ' this is a ZIP64 Local File extra field structure
+                        lfh.TrueUnCompressedSize = z64.UncompressedSize
                     Else
                         lfh.TrueUnCompressedSize = lfh.UncompressedSize
                     End If
@@ -308,8 +304,8 @@ Public Class ExtractZipFile
                     cds.GeneralPurposeFlag = BitConverter.ToUInt16(ByteArray, 8)
                     cds.CompressionMethod = BitConverter.ToUInt16(ByteArray, 10)
                     cds.LastModFileTime = BitConverter.ToUInt16(ByteArray, 12)
-                    cds.LastModFileDate = BitConverter.ToUInt16(ByteArray, 16)
-                    cds.CRC32 = BitConverter.ToUInt32(ByteArray, 18)
+                    cds.LastModFileDate = BitConverter.ToUInt16(ByteArray, 14)
+                    cds.CRC32 = BitConverter.ToUInt32(ByteArray, 16)
                     cds.CompressedSize = BitConverter.ToUInt32(ByteArray, 20)
                     cds.UncompressedSize = BitConverter.ToUInt32(ByteArray, 24)
                     cds.FileNameLength = BitConverter.ToUInt16(ByteArray, 28)
@@ -321,7 +317,7 @@ Public Class ExtractZipFile
                     cds.RelativeOffset = BitConverter.ToUInt32(ByteArray, 42)
                     If cds.FileNameLength > 0 Then
                         ByteArray = ReadBytes(fs, cds.FileNameLength, c_BIGNEGATIVENUMBER)
-                        cds.FileName = FindZeroTerminatedString(ByteArray)
+                        cds.FileName = FindZeroTerminatedString(ByteArray, cds.GeneralPurposeFlag)
                         cds.Path = String.Empty
                         ' Backslash is tried before slash. Either way Path keeps its trailing
                         ' separator, so it can match the Path stored from the local header.
@@ -334,27 +330,39 @@ Public Class ExtractZipFile
                         End If
                     End If
 
+                    nZip64 = -1
                     If cds.ExtraFieldLength > 0 Then
                         cds.ExtraField = ReadBytes(fs, cds.ExtraFieldLength, c_BIGNEGATIVENUMBER)
-                        m_nExtraFieldSignature = BitConverter.ToUInt16(cds.ExtraField, 0)
-                        If m_nExtraFieldSignature = &H1 Then
+                        nZip64 = FindExtraField(cds.ExtraField, ExtraField.Zip64)
+                        If nZip64 >= 0 Then
                             ' this is a ZIP64 Local File extra field structure
-                            z64.Tag = BitConverter.ToUInt16(cds.ExtraField, 0)
-                            z64.Size = BitConverter.ToUInt16(cds.ExtraField, 2)
-                            z64.UncompressedSize = BitConverter.ToInt64(cds.ExtraField, 4)
-                            z64.CompressedSize = BitConverter.ToInt64(cds.ExtraField, 12)
-                            If z64.Size > 16 Then
-                                z64.RelativeHeaderOffset = BitConverter.ToUInt64(cds.ExtraField, 20)
-                                z64.DiskStartNumber = BitConverter.ToUInt32(cds.ExtraField, 28)
+                            z64.Tag = BitConverter.ToUInt16(cds.ExtraField, nZip64)
+                            z64.Size = BitConverter.ToUInt16(cds.ExtraField, nZip64 + 2)
+                            ' Here the block holds only the fields whose 32-bit value is all ones, in
+                            ' this order.
+                            nPosn = nZip64 + 4
+                            If cds.UncompressedSize = c_ALLONES Then
+                                z64.UncompressedSize = BitConverter.ToInt64(cds.ExtraField, nPosn)
+                                nPosn += 8
+                            End If
+                            If cds.CompressedSize = c_ALLONES Then
+                                z64.CompressedSize = BitConverter.ToInt64(cds.ExtraField, nPosn)
+                                nPosn += 8
+                            End If
+                            If cds.RelativeOffset = c_ALLONES Then
+                                z64.RelativeHeaderOffset = BitConverter.ToUInt64(cds.ExtraField, nPosn)
+                                nPosn += 8
+                            End If
+                            If cds.DiskNumberStart = &HFFFF Then
+                                z64.DiskStartNumber = BitConverter.ToUInt32(cds.ExtraField, nPosn)
                             End If
                         End If
                     End If
 
-                    ' Here -1 marks an all-ones size with no Zip64 block first, where the local
-                    ' header branch assigns nothing.
+                    ' Here -1 marks an all-ones size with no Zip64 block.
                     If cds.CompressedSize = c_ALLONES Then
                         ' see if this is a zip64 File.
-                        If BitConverter.ToUInt16(cds.ExtraField, 0) = 1 Then
+                        If nZip64 >= 0 Then
                             ' this is a ZIP64 Local File extra field structure
                             cds.TrueCompressedSize = z64.CompressedSize
                         Else
@@ -366,7 +374,7 @@ Public Class ExtractZipFile
 
                     If cds.UncompressedSize = c_ALLONES Then
                         ' see if this is a zip64 File.
-                        If BitConverter.ToUInt16(cds.ExtraField, 0) = 1 Then
+                        If nZip64 >= 0 Then
                             ' this is a ZIP64 Local File extra field structure
                             cds.TrueUnCompressedSize = z64.UncompressedSize
                         Else
@@ -379,7 +387,7 @@ Public Class ExtractZipFile
                     cds.FileComment = String.Empty
                     If cds.FileCommentLength > 0 Then
                         ByteArray = ReadBytes(fs, cds.FileCommentLength, c_BIGNEGATIVENUMBER)
-                        cds.FileComment = FindZeroTerminatedString(ByteArray)
+                        cds.FileComment = FindZeroTerminatedString(ByteArray, cds.GeneralPurposeFlag)
                     End If
                     ' Matched by name and path. With duplicates, only the first listed entry is
                     ' updated. With no match, nothing changes.
@@ -449,16 +457,28 @@ Public Class ExtractZipFile
         fs.Read(bArray, 0, nLength)
         Return bArray
     End Function
+    ''' <summary>
+    ''' The offset of the first extra-field block with the tag, or -1 when no block has it.
+    ''' </summary>
+    Private Function FindExtraField(ByVal bArray() As Byte, ByVal nTag As ExtraField) As Integer
+        Dim nOffset As Integer = 0
+        Do While nOffset + 4 <= bArray.Length
+            If BitConverter.ToUInt16(bArray, nOffset) = nTag Then Return nOffset
+            nOffset += 4 + BitConverter.ToUInt16(bArray, nOffset + 2)
+        Loop
+        Return -1
+    End Function
     Private Function ReadByte(ByVal fs As FileStream) As Byte
         Return fs.ReadByte
     End Function
     ''' <summary>
-    ''' Decodes as ASCII, so bytes above 127 become "?". The string stops at the first zero byte, or
-    ''' takes the whole array when there is none.
+    ''' Decodes as UTF-8 when bit 11 of the general purpose flag is set, else as code page 437. The
+    ''' string stops at the first zero byte, or takes the whole array when there is none.
     ''' </summary>
-    Private Function FindZeroTerminatedString(ByVal bArray() As Byte) As String
+    Private Function FindZeroTerminatedString(ByVal bArray() As Byte, Optional ByVal nFlag As UInt16 = 0) As String
         'To read a zero terminated string:
-        Dim e As ASCIIEncoding = New ASCIIEncoding
+        Dim e As Encoding = Encoding.GetEncoding(437)
+        If (nFlag And Bits.Bit11) <> 0 Then e = Encoding.UTF8
         Dim lngString As Integer
         'Find the null char, which marks the end of the string:
         For lngString = 0 To bArray.GetUpperBound(0)
@@ -613,7 +633,9 @@ Public Class ExtractZipFile
         Dim Ctime As UInt64
     End Structure
     ''' <summary>
-    ''' RelativeHeaderOffset and DiskStartNumber are filled only when Size exceeds 16.
+    ''' In a local header, RelativeHeaderOffset and DiskStartNumber are filled only when Size
+    ''' exceeds 16; in the central directory, each field is filled only when its 32-bit field is
+    ''' all ones.
     ''' </summary>
     Public Structure Zip64ExtendedInformation
         Dim Tag As UInt16

@@ -74,9 +74,7 @@ Public Class ListViewItemComparer
                 Case "D"c
                     nReturn = CType(sx, DateTime).CompareTo(CType(sy, DateTime))
                 Case "F"c
-                    ' The difference is rounded to Integer, so values closer than 0.5 compare as
-                    ' equal.
-                    nReturn = CInt(CDbl(sx) - CDbl(sy))
+                    nReturn = CDbl(sx).CompareTo(CDbl(sy))
                 Case "I"c
                     nReturn = CInt(sx) - CInt(sy)
                 Case "L"c

@@ -442,10 +442,12 @@ Public Class MainForm
             Dim ZippedFile As ZippedFile = m_ZipData.ZippedFile_Find(nTag)
             If ZippedFile Is Nothing Then
                 e.Cancel = True
+                Exit Sub
             End If
             Dim ZipFile As ZipFile = m_ZipData.ZipFile_Find(ZippedFile.ZipFileID)
             If ZipFile Is Nothing Then
                 e.Cancel = True
+                Exit Sub
             End If
 
             tsmiZippedFolder.Text = String.Format(My.Resources.OpenFolder, ZipFile.Path)
@@ -573,48 +575,54 @@ Public Class MainForm
                 Application.DoEvents()
 
                 Dim fi As New System.IO.FileInfo(filepath)
-                Dim lvTopItem As ListViewItem
+                Dim lvTopItem As ListViewItem = Nothing
                 Dim lvSubItem As ListViewItem.ListViewSubItem
-                lvTopItem = Me.lvZipFiles.Items.Add(file)
-                lvSubItem = lvTopItem.SubItems.Add(DisplayableFileSize(fi.Length))
-                lvSubItem.Tag = fi.Length
-                lvSubItem = lvTopItem.SubItems.Add(fi.LastWriteTime.ToString(My.Resources.FmtDates))
-                lvSubItem.Tag = fi.LastWriteTime
+                Try
+                    lvTopItem = Me.lvZipFiles.Items.Add(file)
+                    lvSubItem = lvTopItem.SubItems.Add(DisplayableFileSize(fi.Length))
+                    lvSubItem.Tag = fi.Length
+                    lvSubItem = lvTopItem.SubItems.Add(fi.LastWriteTime.ToString(My.Resources.FmtDates))
+                    lvSubItem.Tag = fi.LastWriteTime
 
-                Dim et As New ExtractZipFile(filepath)
-                Dim zf As ZipFile = et.ZipFile
-                lvTopItem.Tag = zf.SequenceNumber
-                Dim ndTop As TreeNode = tn.Nodes.Add(filepath & et.ZippedFiles.Count.ToString(My.Resources.FmtNumericsWithParen))
+                    Dim et As New ExtractZipFile(filepath)
+                    Dim zf As ZipFile = et.ZipFile
+                    lvTopItem.Tag = zf.SequenceNumber
+                    Dim ndTop As TreeNode = tn.Nodes.Add(filepath & et.ZippedFiles.Count.ToString(My.Resources.FmtNumericsWithParen))
 
-                For Each zp As ZippedFile In et.ZippedFiles
-                    Application.DoEvents()
-                    If Me.m_bCancel Then
-                        Exit For
-                    End If
-                    Dim ndZippedFile As TreeNode = ndTop.Nodes.Add(zp.Name & zp.UnCompressedSize.ToString(My.Resources.FmtNumericsWithParen))
-                    ndZippedFile.Tag = zp.SequenceNumber
+                    For Each zp As ZippedFile In et.ZippedFiles
+                        Application.DoEvents()
+                        If Me.m_bCancel Then
+                            Exit For
+                        End If
+                        Dim ndZippedFile As TreeNode = ndTop.Nodes.Add(zp.Name & zp.UnCompressedSize.ToString(My.Resources.FmtNumericsWithParen))
+                        ndZippedFile.Tag = zp.SequenceNumber
 
-                    Dim lvZippedFile As ListViewItem
-                    Dim lvZippedSubItem As ListViewItem.ListViewSubItem
+                        Dim lvZippedFile As ListViewItem
+                        Dim lvZippedSubItem As ListViewItem.ListViewSubItem
 
-                    lvZippedFile = Me.lvZippedFiles.Items.Add(zp.Name)
-                    lvZippedFile.Tag = zp.SequenceNumber
+                        lvZippedFile = Me.lvZippedFiles.Items.Add(zp.Name)
+                        lvZippedFile.Tag = zp.SequenceNumber
 
-                    lvZippedSubItem = lvZippedFile.SubItems.Add(zp.UnCompressedSize.ToString(My.Resources.FmtNumerics))
-                    lvZippedSubItem.Tag = zp.UnCompressedSize
-                    lvZippedSubItem = lvZippedFile.SubItems.Add(zp.Modified.ToString)
-                    lvZippedSubItem.Tag = zp.Modified
-                    lvZippedSubItem = lvZippedFile.SubItems.Add(zp.VersionMadeByFmt)
-                    lvZippedSubItem = lvZippedFile.SubItems.Add(zp.VersionToExtractFmt)
-                    lvZippedSubItem = lvZippedFile.SubItems.Add(zp.CompressionMethodFmt)
-                    lvZippedSubItem = lvZippedFile.SubItems.Add(zp.Path)
+                        lvZippedSubItem = lvZippedFile.SubItems.Add(zp.UnCompressedSize.ToString(My.Resources.FmtNumerics))
+                        lvZippedSubItem.Tag = zp.UnCompressedSize
+                        lvZippedSubItem = lvZippedFile.SubItems.Add(zp.Modified.ToString)
+                        lvZippedSubItem.Tag = zp.Modified
+                        lvZippedSubItem = lvZippedFile.SubItems.Add(zp.VersionMadeByFmt)
+                        lvZippedSubItem = lvZippedFile.SubItems.Add(zp.VersionToExtractFmt)
+                        lvZippedSubItem = lvZippedFile.SubItems.Add(zp.CompressionMethodFmt)
+                        lvZippedSubItem = lvZippedFile.SubItems.Add(zp.Path)
 
-                    Me.m_ZipData.ZippedFile_Add(zp)
-                Next
-                lvSubItem = lvTopItem.SubItems.Add(et.ZippedFiles.Count.ToString(My.Resources.FmtNumerics))
-                lvSubItem = lvTopItem.SubItems.Add(fi.DirectoryName)
+                        Me.m_ZipData.ZippedFile_Add(zp)
+                    Next
+                    lvSubItem = lvTopItem.SubItems.Add(et.ZippedFiles.Count.ToString(My.Resources.FmtNumerics))
+                    lvSubItem = lvTopItem.SubItems.Add(fi.DirectoryName)
 
-                Me.m_ZipData.ZipFile_Add(zf)
+                    Me.m_ZipData.ZipFile_Add(zf)
+                Catch ex As System.Exception
+                    ' An archive that cannot be read is left out, and the search goes on.
+                    If lvTopItem IsNot Nothing Then lvTopItem.Remove()
+                    MessageBox.Show(ex.Message)
+                End Try
             Next
 
             '-----------------------------

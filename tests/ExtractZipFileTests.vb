@@ -2,7 +2,10 @@
 ''' Reading archive records. data/streamed.zip was written to a stream (bit 3, sizes in a data
 ''' descriptor); data/comments.zip holds docs/readme.txt (120 bytes, comment "hello comment"), an
 ''' empty empty.txt (comment "empty one") and stored.bin (no comment); data/dated.zip holds
-''' future.txt dated 2050-06-01 18:30 and aes.bin with compression method 99.
+''' future.txt dated 2050-06-01 18:30 and aes.bin with compression method 99; data/names.zip holds
+''' a name flagged as UTF-8 and one in code page 437; in data/zip64.zip, first.txt (15 bytes) has
+''' all-ones sizes in its local header, with its Zip64 block after a timestamp block, and a central
+''' Zip64 block holding only its header offset; second.txt follows it.
 ''' </summary>
 Public Class ExtractZipFileTests
 
@@ -29,6 +32,23 @@ Public Class ExtractZipFileTests
     <Fact>
     Public Sub DateKeepsTheTopBitOfTheYear()
         Assert.Equal(New DateTime(2050, 6, 1, 18, 30, 0), Extract("dated.zip")("future.txt").Modified)
+    End Sub
+
+    <Fact>
+    Public Sub NamesAreReadAsUtf8WhenFlaggedElseAsCodePage437()
+        Dim entries As Dictionary(Of String, ZippedFile) = Extract("names.zip")
+        Assert.Contains("caf" & ChrW(&HE9) & ".txt", entries.Keys)
+        Assert.Contains("na" & ChrW(&HEF) & "ve.txt", entries.Keys)
+    End Sub
+
+    <Fact>
+    Public Sub Zip64BlocksAreFoundAfterOtherBlocksAndHoldOnlyTheAllOnesFields()
+        Dim entries As Dictionary(Of String, ZippedFile) = Nothing
+        Assert.Equal(0, MessageBoxesShown(Sub() entries = Extract("zip64.zip")))
+        Assert.Equal(15L, entries("first.txt").UnCompressedSize)
+        Assert.Equal(15L, entries("first.txt").CompressedSize)
+        Assert.Equal("first comment", entries("first.txt").Comment)
+        Assert.Equal("second comment", entries("second.txt").Comment)
     End Sub
 
     <Fact>

@@ -51,6 +51,22 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
+    Public Sub ArchiveThatCannotBeReadIsLeftOutAndTheSearchGoesOn()
+        Using form As MainForm = LoadedForm()
+            Dim dir As String = ArchiveTree("comments.zip", "versions.zip", Path.Combine("sub", "dated.zip"))
+            ' versions.zip goes once the search has listed it, before it is read.
+            AddHandler form.ssStatus.Items(0).TextChanged,
+                Sub()
+                    If form.ssStatus.Items(0).Text = "Processing: versions.zip" Then File.Delete(Path.Combine(dir, "versions.zip"))
+                End Sub
+            Assert.Equal(1, MessageBoxesShown(Sub() Search(form, dir)))
+            Dim found As List(Of String) = Texts(form.lvZipFiles)
+            found.Sort()
+            Assert.Equal({"comments.zip", "dated.zip"}, found.ToArray)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SavedCatalogueLoadsBackWithTheSameArchivesAndEntries()
         Dim file As String = Path.Combine(ArchiveTree(), "catalogue.wzc")
         Dim zipFiles, zippedFiles As List(Of String)
@@ -85,6 +101,11 @@ Public Class MainFormTests
             Assert.Equal({"empty.txt", "aes.bin", "stored.bin", "future.txt", "readme.txt"}, Texts(form.lvZippedFiles).ToArray)
             onColumnClick.Invoke(form.lvZippedFiles, {New ColumnClickEventArgs(1)})
             Assert.Equal({"readme.txt", "future.txt", "stored.bin", "aes.bin", "empty.txt"}, Texts(form.lvZippedFiles).ToArray)
+
+            ' Made By sorts by number, however close: 2.2, 2.1, 2.0 while descending.
+            Search(form, ArchiveTree("versions.zip"))
+            onColumnClick.Invoke(form.lvZippedFiles, {New ColumnClickEventArgs(3)})
+            Assert.Equal({"new.txt", "mid.txt", "old.txt"}, Texts(form.lvZippedFiles).ToArray)
         End Using
     End Sub
 

@@ -66,6 +66,27 @@ Friend Module TestSupport
     End Function
 
     ''' <summary>
+    ''' Runs the step and closes each message box that it shows; returns how many it showed.
+    ''' </summary>
+    Public Function MessageBoxesShown(ByVal stepToRun As Action) As Integer
+        Dim shown As Integer = 0
+        Using poll As New Timer With {.Interval = 100}
+            AddHandler poll.Tick, Sub()
+                                      For Each open As Form In Application.OpenForms
+                                          If open.GetType().Name = "MessageBoxForm" Then
+                                              shown += 1
+                                              open.Close()
+                                              Exit For
+                                          End If
+                                      Next
+                                  End Sub
+            poll.Start()
+            stepToRun()
+        End Using
+        Return shown
+    End Function
+
+    ''' <summary>
     ''' The control that a click at the point of the control reaches: the deepest window that the X
     ''' server shows there, found through Mono's X11 driver.
     ''' </summary>
