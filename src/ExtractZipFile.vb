@@ -25,7 +25,6 @@ Public Class ExtractZipFile
     Private m_sZipFileName As String
     Private m_nFilePosition As Int64
     Private m_nSignature As UInt32
-    Private m_nExtraFieldSignature As UInt16
     Private m_fs As FileStream = Nothing
     Private m_ZipFile As ZipFile
     Private m_ZippedFiles As List(Of ZippedFile)
