@@ -98,7 +98,7 @@ Public Class ExtractZipFile
         Bit15 = &H8000
     End Enum
 
-    Public ReadOnly Property SequenceNumberx() As Integer
+    Public ReadOnly Property SequenceNumber() As Integer
         Get
             Return m_ZipFile.SequenceNumber
         End Get
@@ -150,8 +150,6 @@ Public Class ExtractZipFile
             Dim cds As New CENTRALDIRECTORYSTRUCTURE
             Dim eocd As New ENDOFCENTRALDIRECTORY
             Dim z64 As New Zip64ExtendedInformation
-            Dim ntfsField As New NTFS
-            Dim ntfstag As New NTFS_Tag
             Dim ByteArray() As Byte
             Dim n As Integer = 0
             Dim nPosn As Integer
@@ -293,7 +291,7 @@ Public Class ExtractZipFile
                     lfh.TrueUnCompressedSize = dd.UncompressedSize
                     CreateZipped(lfh)
                     ' Signature, CRC and two 32-bit sizes: 4 + 4 + 4 + 4 = 16 bytes.
-                    m_nFilePosition = m_nFilePosition + 16
+                    m_nFilePosition = m_nFilePosition + ExtractZipFile.DATADESCRIPTOR_SIZE
                 ElseIf m_nSignature = ExtractZipFile.CENTRALDIRECTORYSTRUCTURE_SIGNATURE Then
                     fs.Position = m_nFilePosition
                     ByteArray = ReadBytes(fs, ExtractZipFile.CENTRALDIRECTORYSTRUCTURE_SIZE, c_BIGNEGATIVENUMBER)
@@ -531,8 +529,7 @@ Public Class ExtractZipFile
         month = (dosDate And &H1E0) \ &H20 ' 0000 0001 1110 0000
         year = (dosDate And &H7E00) \ &H200 + 1980 ' 0111 1110 0000 0000
         If (dosDate And &H8000) <> 0 Then year += 64 ' last bit set
-        Dim sFmtDOSDate As String = String.Format(My.Resources.FmtDOSDate, month, day, year)
-        Return sFmtDOSDate
+        Return String.Format(My.Resources.FmtDOSDate, month, day, year)
     End Function
 
     ''' <summary>
@@ -548,11 +545,9 @@ Public Class ExtractZipFile
         minutes = (dosT And &H7E0) \ &H20       ' 0000 0111 1110 0000
         hour = (dosT And &H7800) \ &H800        ' 0111 1000 0000 0000
         ' The hour mask stops at bit 14, so bit 15, the hour's top bit, adds 16 here. For example,
-        ' &HC000 gives 8 + 16 = 24 - 16... bits 14 and 15 set give 8 + 16 = 24 only if invalid,
-        ' while &H9800 gives 3 + 16 = 19.
+        ' &H9800 gives 3 + 16 = 19.
         If (dosTime And &H8000) <> 0 Then hour += 16 ' last bit set
-        Dim sFmtDOSTime As String = String.Format(My.Resources.FmtDOSTime, hour, minutes, seconds)
-        Return sFmtDOSTime
+        Return String.Format(My.Resources.FmtDOSTime, hour, minutes, seconds)
     End Function
 
     ''' <summary>
