@@ -15,7 +15,7 @@ Public Class MainForm
     Private Const c_OneMB As Integer = c_OneK * c_OneK
     Private Const c_FileFilter As String = "WZCat files (*.wzc)|*.wzc|XML files (*.xml)|*.xml|All files (*.*)|*.* "
     Private Const c_FileFilterIndex As Integer = 2
-    Private Const m_cSoftware As String = "Software"
+    Private Const c_Software As String = "Software"
 
 #End Region
 
@@ -465,9 +465,8 @@ Public Class MainForm
         Dim tsmi As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
 
         Try
-            Dim sysArguement As String = """" & tsmi.Tag.ToString & """"
-            Dim Sysprocess As String = m_sExplorerExe
-            Diagnostics.Process.Start(Sysprocess, sysArguement)
+            Dim sysArgument As String = """" & tsmi.Tag.ToString & """"
+            Diagnostics.Process.Start(m_sExplorerExe, sysArgument)
             Application.DoEvents()
         Catch ex As Exception
             Windows.Forms.MessageBox.Show(ex.Message, m_sProgramName)
@@ -480,9 +479,8 @@ Public Class MainForm
         Dim tsmi As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
 
         Try
-            Dim sysArguement As String = """" & tsmi.Tag.ToString & """"
-            Dim Sysprocess As String = m_sWinZipExe
-            Diagnostics.Process.Start(Sysprocess, sysArguement)
+            Dim sysArgument As String = """" & tsmi.Tag.ToString & """"
+            Diagnostics.Process.Start(m_sWinZipExe, sysArgument)
             Application.DoEvents()
         Catch ex As Exception
             Windows.Forms.MessageBox.Show(ex.Message, m_sProgramName)
@@ -663,16 +661,16 @@ Public Class MainForm
         End If
         m_sDefaultFolder = m_sUserDir
         m_bCancel = False
-        m_sCompanyName = My.Application.Info.CompanyName.ToString
-        m_sProgramName = My.Application.Info.ProductName.ToString
+        m_sCompanyName = My.Application.Info.CompanyName
+        m_sProgramName = My.Application.Info.ProductName
         m_sVersion = My.Application.Info.Version.Major.ToString & "." & My.Application.Info.Version.Minor.ToString
-        m_dblVersion = CDbl(m_sVersion.ToString)
+        m_dblVersion = CDbl(m_sVersion)
 
-        AboutToolStripMenuItem.Text = String.Format("&About {0}", My.Application.Info.Title.ToString)
+        AboutToolStripMenuItem.Text = String.Format("&About {0}", My.Application.Info.Title)
 
         My.User.InitializeWithWindowsUser()
-        Dim sDate As String = "Welcome " & My.User.Name & " on " & My.Computer.Name.ToString
-        ssStatus.Items(0).Text = sDate
+        Dim sWelcome As String = "Welcome " & My.User.Name & " on " & My.Computer.Name
+        ssStatus.Items(0).Text = sWelcome
         m_sUserDir = m_sUserDir & m_sCompanyName & Path.DirectorySeparatorChar
         If Not (System.IO.Directory.Exists(m_sUserDir)) Then
             System.IO.Directory.CreateDirectory(m_sUserDir)
@@ -683,10 +681,10 @@ Public Class MainForm
         End If
 
 
-        Dim keySoftware As RegistryKey = Registry.CurrentUser.OpenSubKey(m_cSoftware, True)
+        Dim keySoftware As RegistryKey = Registry.CurrentUser.OpenSubKey(c_Software, True)
         m_sRegistryKey = m_sCompanyName & "\" & m_sProgramName
         Dim keyApplication As RegistryKey = keySoftware.CreateSubKey(m_sRegistryKey)
-        m_sRegistryKey = m_cSoftware & "\" & m_sRegistryKey
+        m_sRegistryKey = c_Software & "\" & m_sRegistryKey
 
         m_sExplorerExe = keyApplication.GetValue(My.Resources.RegExplorer, My.Resources.RegExplorerDefault).ToString
         m_sWinZipExe = keyApplication.GetValue(My.Resources.RegWinZip, My.Resources.RegWinZipDefault).ToString
