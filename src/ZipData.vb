@@ -28,7 +28,7 @@ Public Class ZipData
     ''' <summary>
     ''' Written as SearchVersion into a newly created ZipInfo row.
     ''' </summary>
-    Private Const m_nClassVersion As Int32 = 1
+    Private Const cClassVersion As Int32 = 1
 
 #Region "ZipInfo"
 
@@ -107,7 +107,7 @@ Public Class ZipData
             Me.ZipInfo_New()
             Me.ZipInfo_Item(cSearchPath) = String.Empty
             Me.ZipInfo_Item(cSearchDate) = Now()
-            Me.ZipInfo_Item(cSearchVersion) = m_nClassVersion
+            Me.ZipInfo_Item(cSearchVersion) = cClassVersion
             Me.ZipInfo_Save()
         End If
     End Sub
@@ -216,9 +216,7 @@ Public Class ZipData
         If m_drZipFile Is Nothing Then
             Return Nothing
         End If
-        Dim mynew As ZipFile
-        mynew = New ZipFile(m_drZipFile)
-        Return mynew
+        Return New ZipFile(m_drZipFile)
 
     End Function
 
@@ -226,9 +224,7 @@ Public Class ZipData
     ''' Returns every entry of one archive, or an empty array when it has none.
     ''' </summary>
     Public Function ZipFile_ZippedFiles(ByVal SequenceID As Int32) As DataRow()
-        Dim m_sSelect As String
-        m_sSelect = cFID & "=" & SequenceID.ToString
-        Return m_dtZippedFile.Select(m_sSelect)
+        Return m_dtZippedFile.Select(cFID & "=" & SequenceID.ToString)
     End Function
 
 #End Region
@@ -352,9 +348,7 @@ Public Class ZipData
         If m_drZippedFile Is Nothing Then
             Return Nothing
         End If
-        Dim mynew As ZippedFile
-        mynew = New ZippedFile(m_drZippedFile)
-        Return mynew
+        Return New ZippedFile(m_drZippedFile)
 
     End Function
 
@@ -414,7 +408,7 @@ Public Class ZipData
 
     Private Sub NewCommon()
         ' The DataSet name becomes the root element of the saved XML.
-        m_ds = New DataSet(My.Application.Info.ProductName.ToString)
+        m_ds = New DataSet(My.Application.Info.ProductName)
         'Store:
         ' ZipInfo - a table to hold the information about the search
         ' ZipFiles - the names of the zipfiles

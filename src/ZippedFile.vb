@@ -222,8 +222,7 @@ Public Class ZippedFile
       ' "2.0". The high byte has no effect on the text.
       Dim nMajor As Integer = (m_nVersionMadeBy And &HFF) \ 10
       Dim nMinor As Integer = (m_nVersionMadeBy And &HFF) Mod 10
-      Dim verstr As String = nMajor.ToString & "." & nMinor.ToString
-      Return verstr
+      Return nMajor.ToString & "." & nMinor.ToString
     End Get
   End Property
 
@@ -244,8 +243,7 @@ Public Class ZippedFile
       ' Same decoding as VersionMadeByFmt: a stored 45 shows as "4.5".
       Dim nMajor As Integer = (m_nVersionToExtract And &HFF) \ 10
       Dim nMinor As Integer = (m_nVersionToExtract And &HFF) Mod 10
-      Dim verstr As String = nMajor.ToString & "." & nMinor.ToString
-      Return verstr
+      Return nMajor.ToString & "." & nMinor.ToString
     End Get
   End Property
 
